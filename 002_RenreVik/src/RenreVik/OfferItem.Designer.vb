@@ -7,6 +7,10 @@ Partial Public Class OfferItem
 
     Friend WithEvents tmrTimer As System.Windows.Forms.Timer
 
+    Public Sub New()
+        InitializeComponent()
+    End Sub
+
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container
         Me.tmrTimer = New System.Windows.Forms.Timer(Me.components)

@@ -21,7 +21,7 @@ Namespace TrayNotifier
         ''' exits without showing a window, so this balloon is its only visible result.
         ''' </summary>
         Private Sub NotifierApplication_StartupNextInstance(ByVal sender As Object, ByVal e As ApplicationServices.StartupNextInstanceEventArgs) Handles Me.StartupNextInstance
-            TrayIconHolder.niTray.ShowBalloonTip(5000, "Thông báo", "Ứng dụng của bạn đã được mở trong hệ thống, vui lòng kiểm tra lại", ToolTipIcon.Info)
+            frmNotify.niTray.ShowBalloonTip(5000, "Thông báo", "Ứng dụng của bạn đã được mở trong hệ thống, vui lòng kiểm tra lại", ToolTipIcon.Info)
         End Sub
 
         <Global.System.Diagnostics.DebuggerStepThroughAttribute()>
