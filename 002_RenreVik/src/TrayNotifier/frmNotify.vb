@@ -6,7 +6,7 @@ Partial Public Class frmNotify
     ''' program.
     ''' </summary>
     Private Sub frmNotify_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
-        Dim top As Integer = 0
+        Dim nextTop As Integer = 0
         For Each line As String In IO.File.ReadAllLines(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "offers.txt"))
             If line.Trim = "" Then Continue For
             Dim card As New RenreVik.OfferItem
@@ -16,9 +16,9 @@ Partial Public Class frmNotify
             card.HoverColor = Color.FromArgb(220, 232, 245)
             card.BandColor = Color.FromArgb(88, 144, 219)
             card.SetValues(line)
-            card.SetBounds(0, top, 420, 90)
+            card.SetBounds(0, nextTop, 420, 90)
             Controls.Add(card)
-            top += card.Height
+            nextTop += card.Height
         Next
     End Sub
 
