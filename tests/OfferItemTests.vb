@@ -55,8 +55,9 @@ Public Class OfferItemTests
         Dim offer As New Card("Tool|2|*deal|1 PC|x|y|30%|$10|$7|")
         Dim regular As New Card("Tool|2|deal|1 PC|x|y|0%|$10|$10|")
         Assert.Equal(Color.FromArgb(204, 75, 53).ToArgb, CType(offer.Draw(Color.White), Bitmap).GetPixel(420 - 72, 11).ToArgb)
-        Assert.Equal(Color.FromArgb(109, 161, 208).ToArgb, CType(regular.Draw(Color.White), Bitmap).GetPixel(420 - 72, 11).ToArgb)
-        Assert.Equal(Color.Green.ToArgb, CType(regular.Draw(Color.White), Bitmap).GetPixel(10, 45).ToArgb)
+        Dim plain As Bitmap = CType(regular.Draw(Color.White), Bitmap)
+        Assert.Equal(Color.FromArgb(109, 161, 208).ToArgb, plain.GetPixel(420 - 72, 11).ToArgb)
+        Assert.Equal(Color.Green.ToArgb, plain.GetPixel(10, 45).ToArgb)
     End Sub
 
     <Fact>
