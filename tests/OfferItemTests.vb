@@ -58,14 +58,24 @@ Public Class OfferItemTests
         Dim plain As Bitmap = CType(regular.Draw(Color.White), Bitmap)
         Assert.Equal(Color.FromArgb(109, 161, 208).ToArgb, plain.GetPixel(420 - 72, 11).ToArgb)
         Assert.Equal(Color.Green.ToArgb, plain.GetPixel(10, 45).ToArgb)
+        ' A regular card with no normal price leaves its band blank, with no sign drawn on it.
+        regular.SoftwareNormalPrice = ""
+        plain = CType(regular.Draw(Color.White), Bitmap)
+        Assert.All(Enumerable.Range(420 - 70, 55), Sub(x) Assert.All(Enumerable.Range(14, 62), Sub(y) Assert.Equal(Color.FromArgb(109, 161, 208).ToArgb, plain.GetPixel(x, y).ToArgb)))
+        ' Shrunk to no height, the card drops its background instead of throwing.
+        regular.Height = 0
+        Assert.Null(regular.BackgroundImage)
     End Sub
 
     <Fact>
     Public Sub HoverFadesToHoverColorWithTheHandCursorAndBack()
         Dim card As New Card("Tool|2|deal|1 PC|x|y|0%|$10|$10|")
+        Dim replaced As Image = card.BackgroundImage
         card.PointerIn()
         Assert.Equal(Cursors.Hand, card.Cursor)
         Assert.Equal(Color.FromArgb(0, 128, 255).ToArgb, card.Settled().GetPixel(200, 80).ToArgb)
+        ' Each frame the fade puts up frees the one it replaces.
+        Assert.Throws(Of ArgumentException)(Function() replaced.Width)
         card.PointerOut()
         Assert.Equal(Cursors.Default, card.Cursor)
         Assert.Equal(Color.White.ToArgb, card.Settled().GetPixel(200, 80).ToArgb)

@@ -367,7 +367,7 @@ Partial Public Class OfferItem
                 Dim normal As Image = Draw(m_NormalColor)
                 _Fade(hover, normal)
             Catch ex As Exception
-                ' Draw throws when the control has no height, and the background then stays empty.
+                ' When Draw throws, the background stays empty.
                 Exit Sub
             End Try
         End If
@@ -387,8 +387,8 @@ Partial Public Class OfferItem
 #Region " Draw Function "
 
     ''' <summary>
-    ''' Returns Nothing when Width is 0. Only the band on the right uses Height; every other row
-    ''' sits at a fixed pixel offset from the top.
+    ''' Returns Nothing when Width or Height is 0. Only the band on the right uses Height; every other
+    ''' row sits at a fixed pixel offset from the top.
     ''' </summary>
     Function Draw(ByVal _Color As Color) As Image
 
@@ -403,7 +403,7 @@ Partial Public Class OfferItem
 
         Dim F_Title, F_Text, F_Price, F_Coupon, F_OldPrice, F_Message, F_Button As Font
 
-        If Me.Width = 0 Then
+        If Me.Width = 0 OrElse Me.Height = 0 Then
             Return Nothing
         End If
         B = New Bitmap(Width, Height)
@@ -510,11 +510,15 @@ Partial Public Class OfferItem
 
         Else
             EFX.FillRectangle(New SolidBrush(Color.FromArgb(109, 161, 208)), ButtonRect)
-            DrawText(G, ChrW(&H2212) & m_SoftwareNormalPrice, F_Button, ButtonRect, Color.White, StringAlignment.Center)
+            DrawText(G, m_SoftwareNormalPrice, F_Button, ButtonRect, Color.White, StringAlignment.Center)
         End If
 
 
         EFX = Nothing
+        G.Dispose()
+        For Each f As Font In {F_Title, F_Text, F_Price, F_Coupon, F_OldPrice, F_Message, F_Button}
+            f.Dispose()
+        Next
         Return B
 
     End Function
@@ -556,6 +560,8 @@ Partial Public Class OfferItem
 
         m_FadeValue = 0
         m_IsFading = True
+        If m_FadeFrom IsNot Nothing Then m_FadeFrom.Dispose()
+        If m_FadeTo IsNot Nothing Then m_FadeTo.Dispose()
         m_FadeFrom = _From
         m_FadeTo = _to
         tmrTimer.Start()
@@ -613,7 +619,10 @@ Partial Public Class OfferItem
                 End Using
             End If
         End If
+        g.Dispose()
+        Dim replaced As Image = BackgroundImage
         BackgroundImage = Final_Image
+        If replaced IsNot Nothing Then replaced.Dispose()
         If m_FadeValue >= 1 Then
             m_IsFading = False
             tmrTimer.Stop()
