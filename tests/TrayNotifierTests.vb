@@ -4,7 +4,7 @@ Public Class TrayNotifierTests
 
     <Fact>
     Public Sub StartGivesTheMainFormWithItsTrayIcon()
-        Dim form As TrayNotifier.frmNotify = AppSettingsHost.ProjectServices.Forms.frmNotify
+        Dim form As TrayNotifier.frmNotify = My.MyProject.Forms.frmNotify
         Assert.NotNull(form.niTray)
         Assert.True(form.niTray.Visible)
         form.Dispose()

@@ -37,7 +37,7 @@ Namespace TrayNotifier
 
         <Global.System.Diagnostics.DebuggerStepThroughAttribute()>
         Protected Overrides Sub OnCreateMainForm()
-            Me.MainForm = AppSettingsHost.ProjectServices.Forms.frmNotify
+            Me.MainForm = My.MyProject.Forms.frmNotify
         End Sub
     End Class
 End Namespace
