@@ -340,17 +340,13 @@ Partial Public Class OfferItem
     ''' drops any fade still running and starts it again from zero.
     ''' </summary>
     Protected Overrides Sub OnMouseEnter(ByVal e As EventArgs)
-        Dim normal As Image = Draw(m_NormalColor)
-        Dim hover As Image = Draw(m_HoverColor)
-        _Fade(normal, hover)
+        _Fade(Draw(m_NormalColor), Draw(m_HoverColor))
         Cursor = Cursors.Hand
         MyBase.OnMouseEnter(e)
     End Sub
 
     Protected Overrides Sub OnMouseLeave(ByVal e As EventArgs)
-        Dim hover As Image = Draw(m_HoverColor)
-        Dim normal As Image = Draw(m_NormalColor)
-        _Fade(hover, normal)
+        _Fade(Draw(m_HoverColor), Draw(m_NormalColor))
         Cursor = Cursors.Default
         MyBase.OnMouseLeave(e)
     End Sub
@@ -363,9 +359,7 @@ Partial Public Class OfferItem
         ' a plain redraw through the timer.
         If Me.BackgroundImage Is Nothing Then
             Try
-                Dim hover As Image = Draw(m_NormalColor)
-                Dim normal As Image = Draw(m_NormalColor)
-                _Fade(hover, normal)
+                _Fade(Draw(m_NormalColor), Draw(m_NormalColor))
             Catch ex As Exception
                 ' When Draw throws, the background stays empty.
                 Exit Sub
@@ -378,8 +372,7 @@ Partial Public Class OfferItem
 #Region " Sub START "
 
     Sub _Refresh()
-        Dim b As Image = Draw(NormalColor)
-        Me.BackgroundImage = b
+        Me.BackgroundImage = Draw(NormalColor)
     End Sub
 
 #End Region
@@ -395,9 +388,8 @@ Partial Public Class OfferItem
         Dim B As Bitmap
         Dim G As Graphics
 
-        Dim rec, inside As Rectangle
+        Dim rec As Rectangle
         Dim sf As StringFormat
-        Dim EFX As Graphics
 
         Dim ColorBorder, ColorRed, ColorBlue As Color
 
@@ -411,12 +403,10 @@ Partial Public Class OfferItem
         ' A 5 px margin is left on every side; the 15 px colour band on the left and the 65 px
         ' price column both sit inside it.
         rec = New Rectangle(5, 5, Me.Width - 10, Me.Height - 10)
-        inside = New Rectangle(20, 20, Me.Width - 40, Me.Height - 40)
         sf = New StringFormat
         sf.LineAlignment = StringAlignment.Center
-        EFX = G
 
-        With EFX
+        With G
             .InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic
             .SmoothingMode = Drawing2D.SmoothingMode.HighQuality
             .TextRenderingHint = m_AntiAlias
@@ -441,7 +431,7 @@ Partial Public Class OfferItem
         Dim textRect1, CouponRect, priceRect, textRect, textRect2, Messagerect, ButtonRect As Rectangle
         ' The title is measured with a width limit of Width - 80 so that the coupon strip and the
         ' licence badge below it follow its real length.
-        textSize = EFX.MeasureString(m_SoftwareName & " " & m_SoftwareVersion, F_Title, Me.Width - 80, sf)
+        textSize = G.MeasureString(m_SoftwareName & " " & m_SoftwareVersion, F_Title, Me.Width - 80, sf)
 
 
 
@@ -475,17 +465,17 @@ Partial Public Class OfferItem
         NewPriceRect = New Rectangle(Width - 75, 63, 65, 19)
 
         Dim iPTLeft As Rectangle
-        iPTLeft = New Rectangle(5, 5, 15, CInt(Me.Height - 10))
-        EFX.FillRectangle(New SolidBrush(m_BandColor), iPTLeft)
+        iPTLeft = New Rectangle(5, 5, 15, Me.Height - 10)
+        G.FillRectangle(New SolidBrush(m_BandColor), iPTLeft)
 
         ' Draw Texts 
         DrawText(G, m_SoftwareName & " " & m_SoftwareVersion, F_Title, textRect1, ColorBorder, StringAlignment.Near)
-        EFX.FillRectangle(New SolidBrush(Color.FromArgb(157, 203, 231)), CouponRect)
+        G.FillRectangle(New SolidBrush(Color.FromArgb(157, 203, 231)), CouponRect)
         DrawText(G, " " & m_SoftwareOffer, F_Text, textRect, Color.FromArgb(38, 54, 87), StringAlignment.Near)
 
 
         'Price Area
-        EFX.FillRectangle(New SolidBrush(ColorBlue), priceRect)
+        G.FillRectangle(New SolidBrush(ColorBlue), priceRect)
         DrawText(G, m_SoftwarePCs, F_Text, priceRect, Color.White, StringAlignment.Center)
 
         DrawText(G, m_SoftwareExtra, F_Text, textRect2, ColorBorder, StringAlignment.Near)
@@ -494,9 +484,9 @@ Partial Public Class OfferItem
         ' Special offers show the discount, the old price struck through and the new price. Other
         ' offers show a single button band holding only the normal price.
         If m_IsOffer = True Then
-            EFX.FillRectangle(New SolidBrush(Color.FromArgb(204, 75, 53)), pt1)
-            EFX.FillRectangle(New SolidBrush(Color.FromArgb(237, 183, 95)), pt2)
-            EFX.FillRectangle(New SolidBrush(Color.FromArgb(109, 161, 208)), pt3)
+            G.FillRectangle(New SolidBrush(Color.FromArgb(204, 75, 53)), pt1)
+            G.FillRectangle(New SolidBrush(Color.FromArgb(237, 183, 95)), pt2)
+            G.FillRectangle(New SolidBrush(Color.FromArgb(109, 161, 208)), pt3)
 
             ' U+2212 is the typographic minus sign, placed before the discount.
             DrawText(G, ChrW(&H2212), F_Coupon, pt4, Color.White, StringAlignment.Far)
@@ -504,17 +494,16 @@ Partial Public Class OfferItem
             DrawText(G, m_SoftwareNormalPrice, F_OldPrice, OldPricerect, Color.White, StringAlignment.Center)
             ' This line runs from (Width - 70, 60) to (Width - 16, 47) to strike through the old
             ' price rectangle, which spans y 43 to 65.
-            EFX.DrawLine(New Pen(ColorRed, 1.5F), Width - 70, 60, Width - 16, 47)
+            G.DrawLine(New Pen(ColorRed, 1.5F), Width - 70, 60, Width - 16, 47)
             DrawText(G, m_SoftwareCurrentPrice, F_Message, NewPriceRect, Color.White, StringAlignment.Center)
 
 
         Else
-            EFX.FillRectangle(New SolidBrush(Color.FromArgb(109, 161, 208)), ButtonRect)
+            G.FillRectangle(New SolidBrush(Color.FromArgb(109, 161, 208)), ButtonRect)
             DrawText(G, m_SoftwareNormalPrice, F_Button, ButtonRect, Color.White, StringAlignment.Center)
         End If
 
 
-        EFX = Nothing
         G.Dispose()
         For Each f As Font In {F_Title, F_Text, F_Price, F_Coupon, F_OldPrice, F_Message, F_Button}
             f.Dispose()
@@ -600,13 +589,13 @@ Partial Public Class OfferItem
         m_FadeValue += 0.051
         Dim Final_Image As Bitmap
         Dim g As Graphics
-        Final_Image = New Bitmap(CType(m_FadeFrom, Image))
+        Final_Image = New Bitmap(m_FadeFrom)
         g = Graphics.FromImage(Final_Image)
 
 
         If m_FadeValue < 100 Then
             If m_FadeFrom IsNot Nothing Then
-                g.DrawImage(CType(m_FadeFrom, Image), 0, 0, Width, Height)
+                g.DrawImage(m_FadeFrom, 0, 0, Width, Height)
             End If
         End If
 
@@ -614,7 +603,7 @@ Partial Public Class OfferItem
             If m_FadeTo IsNot Nothing Then
                 ' The target frame is drawn over the source frame at a rising opacity, so on the
                 ' last tick it covers the source frame completely.
-                Using bmp As Bitmap = SetImageOpacity(CType(m_FadeTo, Bitmap), CSng(m_FadeValue))
+                Using bmp As Bitmap = SetImageOpacity(m_FadeTo, CSng(m_FadeValue))
                     g.DrawImage(bmp, Point.Empty)
                 End Using
             End If
