@@ -393,7 +393,7 @@ Partial Public Class OfferItem
 
         Dim ColorBorder, ColorRed, ColorBlue As Color
 
-        Dim F_Title, F_Text, F_Price, F_Coupon, F_OldPrice, F_Message, F_Button As Font
+        Dim F_Title, F_Text, F_Price, F_Coupon, F_OldPrice, F_NewPrice, F_Button As Font
 
         If Me.Width = 0 OrElse Me.Height = 0 Then
             Return Nothing
@@ -423,40 +423,40 @@ Partial Public Class OfferItem
         F_Price = New Font(My.Resources.strTahoma, 14.9, FontStyle.Bold)
         F_Coupon = New Font(My.Resources.strTahoma, 8.25, FontStyle.Regular)
         F_OldPrice = New Font(My.Resources.strTahoma, 10.25, FontStyle.Bold)
-        F_Message = New Font(My.Resources.strTahoma, 10.25, FontStyle.Bold)
+        F_NewPrice = New Font(My.Resources.strTahoma, 10.25, FontStyle.Bold)
         F_Button = New Font(My.Resources.strTahoma, 10.25, FontStyle.Bold)
 
 
         Dim textSize As SizeF
-        Dim textRect1, CouponRect, priceRect, textRect, textRect2, Messagerect, ButtonRect As Rectangle
+        Dim TitleRect, CouponRect, BadgeRect, OfferRect, ExtraRect, ExpDateRect, ButtonRect As Rectangle
         ' The title is measured with a width limit of Width - 80 so that the coupon strip and the
         ' licence badge below it follow its real length.
         textSize = G.MeasureString(m_SoftwareName & " " & m_SoftwareVersion, F_Title, Me.Width - 80, sf)
 
 
 
-        textRect1 = New Rectangle(30, 10, Me.Width - 80, 19)
+        TitleRect = New Rectangle(30, 10, Me.Width - 80, 19)
         ' With a measured width of 200, the coupon strip spans x 30 to 225 and the badge spans x
         ' 193 to 229, so the badge overlaps the end of the strip.
-        priceRect = New Rectangle(CInt(30 + textSize.Width - 37), 30, 36, 14)
+        BadgeRect = New Rectangle(CInt(30 + textSize.Width - 37), 30, 36, 14)
         CouponRect = New Rectangle(30, 30, CInt(textSize.Width - 5), 14)
 
-        textRect = New Rectangle(30, 30, 150, 14)
-        textRect2 = New Rectangle(30, 52, 200, 14)
-        Messagerect = New Rectangle(30, 67, 200, 14)
+        OfferRect = New Rectangle(30, 30, 150, 14)
+        ExtraRect = New Rectangle(30, 52, 200, 14)
+        ExpDateRect = New Rectangle(30, 67, 200, 14)
         ButtonRect = New Rectangle(Me.Width - 75, 9, 65, Height - 18)
 
-        Dim pt1, pt2, pt3, pt4, DiscountRect, OldPricerect, NewPriceRect As Rectangle
+        Dim DiscountBand, OldPriceBand, NewPriceBand, MinusRect, DiscountRect, OldPricerect, NewPriceRect As Rectangle
 
         ' These three bands stack with no gaps at y 9 to 46, 46 to 63 and 63 to 82 in the right
         ' column from Width - 75 to Width - 10.
-        pt1 = New Rectangle(Width - 75, 9, 65, 37)
+        DiscountBand = New Rectangle(Width - 75, 9, 65, 37)
 
-        pt2 = New Rectangle(Width - 75, 46, 65, 17)
+        OldPriceBand = New Rectangle(Width - 75, 46, 65, 17)
 
-        pt3 = New Rectangle(Width - 75, 63, 65, 19)
+        NewPriceBand = New Rectangle(Width - 75, 63, 65, 19)
 
-        pt4 = New Rectangle(Width - 45, 12, 30, 12)
+        MinusRect = New Rectangle(Width - 45, 12, 30, 12)
 
         DiscountRect = New Rectangle(Width - 75, 22, 65, 22)
 
@@ -464,38 +464,38 @@ Partial Public Class OfferItem
 
         NewPriceRect = New Rectangle(Width - 75, 63, 65, 19)
 
-        Dim iPTLeft As Rectangle
-        iPTLeft = New Rectangle(5, 5, 15, Me.Height - 10)
-        G.FillRectangle(New SolidBrush(m_BandColor), iPTLeft)
+        Dim LeftBand As Rectangle
+        LeftBand = New Rectangle(5, 5, 15, Me.Height - 10)
+        G.FillRectangle(New SolidBrush(m_BandColor), LeftBand)
 
         ' Draw Texts 
-        DrawText(G, m_SoftwareName & " " & m_SoftwareVersion, F_Title, textRect1, ColorBorder, StringAlignment.Near)
+        DrawText(G, m_SoftwareName & " " & m_SoftwareVersion, F_Title, TitleRect, ColorBorder, StringAlignment.Near)
         G.FillRectangle(New SolidBrush(Color.FromArgb(157, 203, 231)), CouponRect)
-        DrawText(G, " " & m_SoftwareOffer, F_Text, textRect, Color.FromArgb(38, 54, 87), StringAlignment.Near)
+        DrawText(G, " " & m_SoftwareOffer, F_Text, OfferRect, Color.FromArgb(38, 54, 87), StringAlignment.Near)
 
 
-        'Price Area
-        G.FillRectangle(New SolidBrush(ColorBlue), priceRect)
-        DrawText(G, m_SoftwarePCs, F_Text, priceRect, Color.White, StringAlignment.Center)
+        'PCs badge
+        G.FillRectangle(New SolidBrush(ColorBlue), BadgeRect)
+        DrawText(G, m_SoftwarePCs, F_Text, BadgeRect, Color.White, StringAlignment.Center)
 
-        DrawText(G, m_SoftwareExtra, F_Text, textRect2, ColorBorder, StringAlignment.Near)
-        DrawText(G, m_SoftwareExpDate, F_Text, Messagerect, ColorRed, StringAlignment.Near)
+        DrawText(G, m_SoftwareExtra, F_Text, ExtraRect, ColorBorder, StringAlignment.Near)
+        DrawText(G, m_SoftwareExpDate, F_Text, ExpDateRect, ColorRed, StringAlignment.Near)
 
         ' Special offers show the discount, the old price struck through and the new price. Other
         ' offers show a single button band holding only the normal price.
         If m_IsOffer = True Then
-            G.FillRectangle(New SolidBrush(Color.FromArgb(204, 75, 53)), pt1)
-            G.FillRectangle(New SolidBrush(Color.FromArgb(237, 183, 95)), pt2)
-            G.FillRectangle(New SolidBrush(Color.FromArgb(109, 161, 208)), pt3)
+            G.FillRectangle(New SolidBrush(Color.FromArgb(204, 75, 53)), DiscountBand)
+            G.FillRectangle(New SolidBrush(Color.FromArgb(237, 183, 95)), OldPriceBand)
+            G.FillRectangle(New SolidBrush(Color.FromArgb(109, 161, 208)), NewPriceBand)
 
             ' U+2212 is the typographic minus sign, placed before the discount.
-            DrawText(G, ChrW(&H2212), F_Coupon, pt4, Color.White, StringAlignment.Far)
+            DrawText(G, ChrW(&H2212), F_Coupon, MinusRect, Color.White, StringAlignment.Far)
             DrawText(G, m_SoftwareDiscount, F_Price, DiscountRect, Color.White, StringAlignment.Center)
             DrawText(G, m_SoftwareNormalPrice, F_OldPrice, OldPricerect, Color.White, StringAlignment.Center)
             ' This line runs from (Width - 70, 60) to (Width - 16, 47) to strike through the old
             ' price rectangle, which spans y 43 to 65.
             G.DrawLine(New Pen(ColorRed, 1.5F), Width - 70, 60, Width - 16, 47)
-            DrawText(G, m_SoftwareCurrentPrice, F_Message, NewPriceRect, Color.White, StringAlignment.Center)
+            DrawText(G, m_SoftwareCurrentPrice, F_NewPrice, NewPriceRect, Color.White, StringAlignment.Center)
 
 
         Else
@@ -505,7 +505,7 @@ Partial Public Class OfferItem
 
 
         G.Dispose()
-        For Each f As Font In {F_Title, F_Text, F_Price, F_Coupon, F_OldPrice, F_Message, F_Button}
+        For Each f As Font In {F_Title, F_Text, F_Price, F_Coupon, F_OldPrice, F_NewPrice, F_Button}
             f.Dispose()
         Next
         Return B
